@@ -188,25 +188,21 @@ Namespace com.jallator.www
 
     <System.Xml.Serialization.SoapTypeAttribute("TransactionSearchResult", "urn:jallator")> _
     Public Class TransactionSearchResult
-        ''' <summary>
-        ''' Single keeps about seven significant digits, so large totals lose cents: 1234567.89 is
-        ''' stored as 1234567.875.
-        ''' </summary>
-        Public AuthOnlyAmount As Single
+        Public AuthOnlyAmount As Double
         <System.Xml.Serialization.SoapElementAttribute(DataType:="integer")> _
         Public AuthOnlyCount As String
-        Public CreditsAmount As Single
+        Public CreditsAmount As Double
         <System.Xml.Serialization.SoapElementAttribute(DataType:="integer")> _
         Public CreditsCount As String
-        Public DeclinesAmount As Single
+        Public DeclinesAmount As Double
         <System.Xml.Serialization.SoapElementAttribute(DataType:="integer")> _
         Public DeclinesCount As String
-        Public ErrorsAmount As Single
+        Public ErrorsAmount As Double
         <System.Xml.Serialization.SoapElementAttribute(DataType:="integer")> _
         Public ErrorsCount As String
         <System.Xml.Serialization.SoapElementAttribute(DataType:="integer")> _
         Public Limit As String
-        Public SalesAmount As Single
+        Public SalesAmount As Double
         <System.Xml.Serialization.SoapElementAttribute(DataType:="integer")> _
         Public SalesCount As String
         <System.Xml.Serialization.SoapElementAttribute(DataType:="integer")> _
@@ -220,7 +216,7 @@ Namespace com.jallator.www
         Public TransactionsMatched As String
         <System.Xml.Serialization.SoapElementAttribute(DataType:="integer")> _
         Public TransactionsReturned As String
-        Public VoidsAmount As Single
+        Public VoidsAmount As Double
         <System.Xml.Serialization.SoapElementAttribute(DataType:="integer")> _
         Public VoidsCount As String
     End Class

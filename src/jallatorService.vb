@@ -20,7 +20,8 @@ Namespace com.jallator.www
      System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.ComponentModel.DesignerCategoryAttribute("code"),  _
      System.Xml.Serialization.SoapIncludeAttribute(GetType(FieldValue)),  _
-     System.Xml.Serialization.SoapIncludeAttribute(GetType(SearchParam))>  _
+     System.Xml.Serialization.SoapIncludeAttribute(GetType(SearchParam)),  _
+     System.Xml.Serialization.SoapIncludeAttribute(GetType(Global.CyvaDex.SearchParam))>  _
     Public Class jallatorService
         Inherits System.Web.Services.Protocols.SoapHttpClientProtocol
         
