@@ -320,12 +320,14 @@ Public Class JallatorGateway
     End Function
 
     ''' <summary>A TransactionObject from FieldValue pairs, each naming a member of its Details,
-    ''' CreditCardData or CheckData, or its CustomerID or AccountHolder.</summary>
+    ''' CreditCardData or CheckData (left out when empty), or its CustomerID or AccountHolder.</summary>
     Private Shared Function FromFields(fields As IEnumerable(Of (String, String))) As XElement
         Dim record = <Transaction xsi:type="tns:TransactionObject"/>
         For Each field In fields
             Dim part = {"Details", "CreditCardData", "CheckData"}.FirstOrDefault(Function(p) Member(Member("TransactionObject", p), field.Item1) IsNot Nothing)
-            If part IsNot Nothing Then
+            If part IsNot Nothing AndAlso field.Item2 = "" Then
+                Continue For
+            ElseIf part IsNot Nothing Then
                 Dim type = Member("TransactionObject", part)
                 If record.Element(part) Is Nothing Then record.Add(<<%= part %> xsi:type=<%= "tns:" & type %>/>)
                 record.Element(part).Add(Leaf(type, field.Item1, field.Item2))
@@ -353,8 +355,7 @@ Public Class JallatorGateway
     ''' and the open batch for an approved sale or credit.</summary>
     Private Function Charge(record As XElement, kind As String, Optional custNum As Integer = 0, Optional authCode As String = Nothing) As XElement
         Dim t As New Transaction With {.RefNum = Transactions.Count + 1, .Record = record, .Kind = kind, .CustNum = custNum, .Stamp = Date.Parse(Timestamp(), CultureInfo.InvariantCulture)}
-        Dim amount As Double
-        Double.TryParse(record.<Details>.<Amount>.Value, NumberStyles.Float, CultureInfo.InvariantCulture, amount)
+        Dim amount = JallatorGateway.Amount(record)
         Dim card = record.<CreditCardData>.<CardNumber>.Value
         Dim hasCheck = Not String.IsNullOrEmpty(record.<CheckData>.<Account>.Value) AndAlso Not String.IsNullOrEmpty(record.<CheckData>.<Routing>.Value)
         Dim problem As String = Nothing
@@ -409,7 +410,13 @@ Public Class JallatorGateway
     End Function
 
     Private Shared Function Sum(found As IEnumerable(Of Transaction), category As String) As Double
-        Return Math.Round(found.Where(Function(t) JallatorGateway.Category(t) = category).Sum(Function(t) XmlConvert.ToDouble(t.Record.<Details>.<Amount>.Value)), 2)
+        Return Math.Round(found.Where(Function(t) JallatorGateway.Category(t) = category).Sum(Function(t) Amount(t.Record)), 2)
+    End Function
+
+    Private Shared Function Amount(record As XElement) As Double
+        Dim value As Double
+        Double.TryParse(record.<Details>.<Amount>.Value, NumberStyles.Float, CultureInfo.InvariantCulture, value)
+        Return value
     End Function
 
     ''' <summary>The TransactionObject as sent, with its response and status.</summary>
