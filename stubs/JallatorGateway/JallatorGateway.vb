@@ -148,8 +148,7 @@ Public Class JallatorGateway
                 Return Charge(FromFields(params.Where(Function(f) name <> "postAuth" OrElse f.Item1 <> "AuthCode")), If(name = "runCredit", "Credit", "Sale"), authCode:=authCode)
             Case "runQuickSale"
                 Dim earlier = Find(Transactions, arg("RefNum"), "Transaction")
-                Dim record = <Transaction xsi:type="tns:TransactionObject"><%= earlier.Record.Elements().Where(Function(e) {"CheckData", "CreditCardData", "CustomerID"}.Contains(e.Name.LocalName)) %><%= args("Details") %></Transaction>
-                Return Charge(record, If(arg("AuthOnly") = "true", "AuthOnly", "Sale"), earlier.CustNum)
+                Return ChargeAgain(earlier.Record, args, earlier.CustNum)
             Case "captureTransaction"
                 Dim t = Find(Transactions, arg("RefNum"), "Transaction")
                 If t.Kind <> "AuthOnly" OrElse t.Response.<ResultCode>.Value <> "A" Then Return Response(t.RefNum, 0, "E", "Error", Nothing, "Only an approved authorization can be captured")
@@ -208,9 +207,7 @@ Public Class JallatorGateway
                 Dim found = Search(Customers.Values, Function(c) c, "CustomerObject", args)
                 Return Result("CustomerSearchResult", <x/>, Page(found, args), "CustomerObject", "Customers", "CustomersMatched", found.Count, "CustomersReturned", args)
             Case "runCustomerSale"
-                Dim customer = Find(Customers, arg("CustNum"), "Customer")
-                Dim record = <Transaction xsi:type="tns:TransactionObject"><%= customer.Elements().Where(Function(e) {"CheckData", "CreditCardData", "CustomerID"}.Contains(e.Name.LocalName)) %><%= args("Details") %></Transaction>
-                Return Charge(record, If(arg("AuthOnly") = "true", "AuthOnly", "Sale"), Integer.Parse(arg("CustNum")))
+                Return ChargeAgain(Find(Customers, arg("CustNum"), "Customer"), args, Integer.Parse(arg("CustNum")))
             Case "getCustomerHistory"
                 Dim custNum = Integer.Parse(arg("CustNum"))
                 Find(Customers, arg("CustNum"), "Customer")
@@ -378,6 +375,13 @@ Public Class JallatorGateway
                    <ClientIP xsi:type="xsd:string"><%= ClientIP %></ClientIP>)
         Transactions(t.RefNum) = t
         Return t.Response
+    End Function
+
+    ''' <summary>A transaction with new Details on the card or check and CustomerID of a stored
+    ''' transaction or customer; an authorization only when AuthOnly is true.</summary>
+    Private Function ChargeAgain(source As XElement, args As Dictionary(Of String, XElement), custNum As Integer) As XElement
+        Dim record = <Transaction xsi:type="tns:TransactionObject"><%= source.Elements().Where(Function(e) {"CheckData", "CreditCardData", "CustomerID"}.Contains(e.Name.LocalName)) %><%= args("Details") %></Transaction>
+        Return Charge(record, If(args("AuthOnly").Value = "true", "AuthOnly", "Sale"), custNum)
     End Function
 
     Private Shared Function Luhn(card As String) As Boolean
