@@ -169,7 +169,7 @@ Public Class JallatorGateway
                 Return Find(Transactions, arg("RefNum"), "Transaction").Response
             Case "searchTransactions"
                 Dim found = Search(Transactions.Values, Function(t) View(t), "TransactionObject", args)
-                Return Totals(found, "TransactionSearchResult", <x/>, Page(found, args).Select(Function(t) View(t)), "Transactions", "TransactionsReturned", args)
+                Return TransactionResult(found, Page(found, args), args)
             Case "addCustomer"
                 LastCustNum += 1
                 Customers(LastCustNum) = args("CustomerData")
@@ -205,7 +205,7 @@ Public Class JallatorGateway
                 Return match.First().Key
             Case "searchCustomers"
                 Dim found = Search(Customers.Values, Function(c) c, "CustomerObject", args)
-                Return Result("CustomerSearchResult", <x/>, Page(found, args), "CustomerObject", "Customers", "CustomersMatched", found.Count, "CustomersReturned", args)
+                Return Result("CustomerSearchResult", Page(found, args), "CustomerObject", "Customers", "CustomersMatched", found.Count, "CustomersReturned", args)
             Case "runCustomerSale"
                 Return ChargeAgain(Find(Customers, arg("CustNum"), "Customer"), args, Integer.Parse(arg("CustNum")))
             Case "getCustomerHistory"
@@ -213,7 +213,7 @@ Public Class JallatorGateway
                 Find(Customers, arg("CustNum"), "Customer")
                 Dim found = Transactions.Values.Where(Function(t) t.CustNum = custNum).ToList()
                 Dim all = New Dictionary(Of String, XElement) From {{"Start", <Start>0</Start>}, {"Limit", <Limit><%= found.Count %></Limit>}}
-                Return Totals(found, "TransactionSearchResult", <x/>, found.Select(Function(t) View(t)), "Transactions", "TransactionsReturned", all)
+                Return TransactionResult(found, found, all)
             Case "closeBatch"
                 Dim number = BatchNumber(arg("BatchNum"))
                 If Batches(number).Closed IsNot Nothing Then Return False
@@ -232,7 +232,7 @@ Public Class JallatorGateway
                                  <NetAmount xsi:type="xsd:double"><%= Math.Round(net, 2) %></NetAmount>
                                  <TransactionCount xsi:type="xsd:integer"><%= found.Count %></TransactionCount>
                              </BatchStatus>
-                Return Totals(found, "BatchStatus", summary, Nothing, Nothing, Nothing, Nothing, "Credits", "Sales", "Voids")
+                Return Totals(found, summary, "Credits", "Sales", "Voids")
             Case "getBatchTransactions"
                 Dim number = BatchNumber(arg("BatchNum"))
                 Return ArrayOf("Transactions", "TransactionObject", Transactions.Values.Where(Function(t) t.Batch = number).Select(Function(t) View(t)))
@@ -272,7 +272,7 @@ Public Class JallatorGateway
                 Return True
             Case "searchMerchants"
                 Dim found = Search(Merchants.Values, Function(m) m, "MerchantObject", args)
-                Return Result("MerchantSearchResult", <x/>, Page(found, args), "MerchantObject", "Merchants", "MerchantsMatched", found.Count, "MerchantsReturn", args)
+                Return Result("MerchantSearchResult", Page(found, args), "MerchantObject", "Merchants", "MerchantsMatched", found.Count, "MerchantsReturn", args)
             Case "getMerchantSummary"
                 Find(Merchants, arg("MerchantID"), "Merchant")
                 Dim first = ParseDate(arg("Start")), last = ParseDate(arg("End"))
@@ -351,7 +351,7 @@ Public Class JallatorGateway
     ''' <summary>Runs a transaction: the next RefNum, a result from its amount and card or check,
     ''' and the open batch for an approved sale or credit.</summary>
     Private Function Charge(record As XElement, kind As String, Optional custNum As Integer = 0, Optional authCode As String = Nothing) As XElement
-        Dim t As New Transaction With {.RefNum = Transactions.Count + 1, .Record = record, .Kind = kind, .CustNum = custNum, .Stamp = Date.Parse(Timestamp(), CultureInfo.InvariantCulture)}
+        Dim t As New Transaction With {.RefNum = Transactions.Count + 1, .Record = record, .Kind = kind, .CustNum = custNum, .Stamp = Now()}
         Dim amount = JallatorGateway.Amount(record)
         Dim card = record.<CreditCardData>.<CardNumber>.Value
         Dim hasCheck = Not String.IsNullOrEmpty(record.<CheckData>.<Account>.Value) AndAlso Not String.IsNullOrEmpty(record.<CheckData>.<Routing>.Value)
@@ -371,7 +371,7 @@ Public Class JallatorGateway
             If kind <> "AuthOnly" Then t.Batch = Batches.Keys.Last()
             t.Response = Response(t.RefNum, t.Batch, "A", "Approved", If(authCode, "A" & t.RefNum.ToString("00000")), Nothing)
         End If
-        record.Add(<DateTime xsi:type="xsd:string"><%= Timestamp() %></DateTime>,
+        record.Add(<DateTime xsi:type="xsd:string"><%= t.Stamp.ToString("yyyy-MM-dd HH:mm:ss", CultureInfo.InvariantCulture) %></DateTime>,
                    <ClientIP xsi:type="xsd:string"><%= ClientIP %></ClientIP>)
         Transactions(t.RefNum) = t
         Return t.Response
@@ -472,21 +472,23 @@ Public Class JallatorGateway
 
     ''' <summary>A search result of type: the page of items as an array, with the matched and
     ''' returned counts, StartIndex and Limit.</summary>
-    Private Shared Function Result(type As String, into As XElement, items As IEnumerable(Of XElement), itemType As String, arrayName As String, matchedName As String, matched As Integer, returnedName As String, args As Dictionary(Of String, XElement)) As XElement
+    Private Shared Function Result(type As String, items As IEnumerable(Of XElement), itemType As String, arrayName As String, matchedName As String, matched As Integer, returnedName As String, args As Dictionary(Of String, XElement)) As XElement
         Dim array = ArrayOf(arrayName, itemType, items)
-        into.SetAttributeValue(GetXmlNamespace(xsi) + "type", "tns:" & type)
-        into.Add(array,
-                 <<%= matchedName %> xsi:type="xsd:integer"><%= matched %></>,
-                 <<%= returnedName %> xsi:type="xsd:integer"><%= array.Elements().Count() %></>,
-                 <StartIndex xsi:type="xsd:integer"><%= args("Start").Value %></StartIndex>,
-                 <Limit xsi:type="xsd:integer"><%= args("Limit").Value %></Limit>)
-        Return into
+        Return <Result xsi:type=<%= "tns:" & type %>><%= array %>
+                   <<%= matchedName %> xsi:type="xsd:integer"><%= matched %></>
+                   <<%= returnedName %> xsi:type="xsd:integer"><%= array.Elements().Count() %></>
+                   <StartIndex xsi:type="xsd:integer"><%= args("Start").Value %></StartIndex>
+                   <Limit xsi:type="xsd:integer"><%= args("Limit").Value %></Limit></Result>
+    End Function
+
+    ''' <summary>A TransactionSearchResult of the page of transactions, with the totals over all found.</summary>
+    Private Function TransactionResult(found As List(Of Transaction), page As IEnumerable(Of Transaction), args As Dictionary(Of String, XElement)) As XElement
+        Return Totals(found, Result("TransactionSearchResult", page.Select(Function(t) View(t)), "TransactionObject", "Transactions", "TransactionsMatched", found.Count, "TransactionsReturned", args))
     End Function
 
     ''' <summary>The counts and amounts of the given categories (all of them when none is
-    ''' named) over the transactions found, added to a result or to a search result.</summary>
-    Private Shared Function Totals(found As List(Of Transaction), type As String, into As XElement, items As IEnumerable(Of XElement), arrayName As String, returnedName As String, args As Dictionary(Of String, XElement), ParamArray only As String()) As XElement
-        If items IsNot Nothing Then Result(type, into, items, "TransactionObject", arrayName, "TransactionsMatched", found.Count, returnedName, args)
+    ''' named) over the transactions found, added to a result.</summary>
+    Private Shared Function Totals(found As List(Of Transaction), into As XElement, ParamArray only As String()) As XElement
         For Each c In If(only.Length = 0, Categories, only)
             into.Add(<<%= c & "Count" %> xsi:type="xsd:integer"><%= found.Where(Function(t) Category(t) = c).Count() %></>,
                      <<%= c & "Amount" %> xsi:type="xsd:double"><%= Sum(found, c) %></>)
