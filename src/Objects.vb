@@ -54,7 +54,7 @@ Namespace com.jallator.www
         <System.Xml.Serialization.SoapElementAttribute(DataType:="integer")> _
         Public MerchantsMatched As String
         <System.Xml.Serialization.SoapElementAttribute(DataType:="integer")> _
-        Public MerchantsReturn As String
+        Public MerchantsReturned As String
         <System.Xml.Serialization.SoapElementAttribute(DataType:="integer")> _
         Public StartIndex As String
     End Class

@@ -62,7 +62,7 @@ Public Class MerchantTests
         Apply("Acorn")
         Dim found = Client.searchMerchants(Token, New SearchParam() {New SearchParam With {.Field = "Company", .Type = "contains", .Value = "ac"}}, True, "0", "10")
         Assert.Equal("2", found.MerchantsMatched)
-        Assert.Equal("2", found.MerchantsReturn)
+        Assert.Equal("2", found.MerchantsReturned)
         Assert.Equal({"Acme", "Acorn"}, DirectCast(found.Merchants, Object()).Cast(Of MerchantObject)().Select(Function(m) m.Company))
     End Sub
 

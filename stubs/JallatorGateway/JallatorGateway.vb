@@ -272,7 +272,7 @@ Public Class JallatorGateway
                 Return True
             Case "searchMerchants"
                 Dim found = Search(Merchants.Values, Function(m) m, "MerchantObject", args)
-                Return Result("MerchantSearchResult", Page(found, args), "MerchantObject", "Merchants", "MerchantsMatched", found.Count, "MerchantsReturn", args)
+                Return Result("MerchantSearchResult", Page(found, args), "MerchantObject", "Merchants", "MerchantsMatched", found.Count, "MerchantsReturned", args)
             Case "getMerchantSummary"
                 Find(Merchants, arg("MerchantID"), "Merchant")
                 Dim first = ParseDate(arg("Start")), last = ParseDate(arg("End"))
