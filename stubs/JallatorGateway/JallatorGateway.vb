@@ -277,8 +277,8 @@ Public Class JallatorGateway
                 Find(Merchants, arg("MerchantID"), "Merchant")
                 Dim first = ParseDate(arg("Start")), last = ParseDate(arg("End"))
                 Dim found = Transactions.Values.Where(Function(t) t.Stamp.Date >= first AndAlso t.Stamp.Date <= last).ToList()
-                Dim fields = {"Sales", "Credits", "Voids"}.SelectMany(Function(c) {(c & "Count", CStr(found.Where(Function(t) Category(t) = c).Count())), (c & "Amount", XmlConvert.ToString(Sum(found, c)))}).
-                    Concat({"Declines", "Errors"}.Select(Function(c) (c & "Count", CStr(found.Where(Function(t) Category(t) = c).Count()))))
+                Dim fields = {"Sales", "Credits", "Voids"}.SelectMany(Function(c) {(c & "Count", CStr(Count(found, c))), (c & "Amount", XmlConvert.ToString(Sum(found, c)))}).
+                    Concat({"Declines", "Errors"}.Select(Function(c) (c & "Count", CStr(Count(found, c)))))
                 Return ArrayOf("Summary", "FieldValue", fields.Select(Function(f) <FieldValue xsi:type="tns:FieldValue"><Field xsi:type="xsd:string"><%= f.Item1 %></Field><Value xsi:type="xsd:string"><%= f.Item2 %></Value></FieldValue>))
         End Select
         Throw New Exception("Operation " & name & " not found")
@@ -413,6 +413,10 @@ Public Class JallatorGateway
         Return If(t.Kind = "Sale", "Sales", If(t.Kind = "Credit", "Credits", "AuthOnly"))
     End Function
 
+    Private Shared Function Count(found As IEnumerable(Of Transaction), category As String) As Integer
+        Return found.Count(Function(t) JallatorGateway.Category(t) = category)
+    End Function
+
     Private Shared Function Sum(found As IEnumerable(Of Transaction), category As String) As Double
         Return Math.Round(found.Where(Function(t) JallatorGateway.Category(t) = category).Sum(Function(t) Amount(t.Record)), 2)
     End Function
@@ -490,7 +494,7 @@ Public Class JallatorGateway
     ''' named) over the transactions found, added to a result.</summary>
     Private Shared Function Totals(found As List(Of Transaction), into As XElement, ParamArray only As String()) As XElement
         For Each c In If(only.Length = 0, Categories, only)
-            into.Add(<<%= c & "Count" %> xsi:type="xsd:integer"><%= found.Where(Function(t) Category(t) = c).Count() %></>,
+            into.Add(<<%= c & "Count" %> xsi:type="xsd:integer"><%= Count(found, c) %></>,
                      <<%= c & "Amount" %> xsi:type="xsd:double"><%= Sum(found, c) %></>)
         Next
         Return into
