@@ -82,7 +82,7 @@ Public Class BatchTests
         Dim tab = Upload("T1" & vbTab & "3" & vbTab & Visa & vbLf & "I1" & vbTab & "4" & vbTab & Visa, "tab", "", overrideDuplicates:=False)
         Assert.Equal("2", tab.BatchNum)
         Assert.Equal(("1", "0", "1"), (tab.Approved, tab.Declined, tab.Errors))
-        Assert.Equal("4", Client.searchTransactions(Token, New SearchParam() {}, True, "0", "10").TransactionsMatched)
+        Assert.Equal("4", Everything().TransactionsMatched)
     End Sub
 
     <Fact>

@@ -30,6 +30,11 @@ Public MustInherit Class GatewayTest
         Return Client.runSale(Token, Fields("Amount=" & amount, "CardNumber=" & card))
     End Function
 
+    ''' <summary>A search for every transaction, for its counts and totals.</summary>
+    Protected Function Everything() As TransactionSearchResult
+        Return Client.searchTransactions(Token, New SearchParam() {}, True, "0", "100")
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Gateway.Stop()
     End Sub

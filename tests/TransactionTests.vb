@@ -5,10 +5,6 @@ Imports Xunit
 Public Class TransactionTests
     Inherits GatewayTest
 
-    Private Function Everything() As TransactionSearchResult
-        Return Client.searchTransactions(Token, New SearchParam() {}, True, "0", "100")
-    End Function
-
     <Fact>
     Public Sub RunSaleApprovesASaleIntoTheOpenBatch()
         Dim response = Client.runSale(Token, Fields("Amount=12.50", "CardNumber=" & Visa, "CardExpiration=0930", "Invoice=1001"))
